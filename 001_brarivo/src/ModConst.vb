@@ -6,7 +6,7 @@ Module ModConst
     Public Const APP_PATH_FILE As String = "\admin\Execute"
     Public Const APP_NAME As String = "brarivo.exe"
     Public Const ERR_VBS As String = "\admin\Err.vbs"
-    Public Const KEY As String = "YOUR_ENCRYPTION_KEY"
+    Public Const KEY As String = "blackcoffee"
 
     Public Const SET_AUTH_REGIST As String = "/setting/auth/regist"
     Public Const SET_AUTH_FULL As String = "/setting/auth/full"

@@ -42,14 +42,14 @@ Public Class LoginDialog
             Dim setXml As New SetXml()
             Dim xmlFile As String = myFunc.AppPath() + "\admin\Property.xml"
 
-            If ComboBox_Unlock_User.Text = "フルアクセス" Then
-                '設定画面データ
-                SettingDialog.TextBox_Software_Pass.Text = MyEncrypt.DecryptString(setXml.getValue(xmlFile, "/setting/path/apppath"), "ENCRYPTION_KEY_PLACEHOLDER")
-                SettingDialog.TextBox_Switch_User.Text = MyEncrypt.DecryptString(setXml.getValue(xmlFile, "/setting/switchuser/user"), "ENCRYPTION_KEY_PLACEHOLDER")
-                SettingDialog.MaskedTextBox_Switch_Pass.Text = MyEncrypt.DecryptString(setXml.getValue(xmlFile, "/setting/switchuser/password"), "ENCRYPTION_KEY_PLACEHOLDER")
-                SettingDialog.TextBox_Switch_Domain.Text = MyEncrypt.DecryptString(setXml.getValue(xmlFile, "/setting/switchuser/domain"), "ENCRYPTION_KEY_PLACEHOLDER")
-                SettingDialog.CheckBox_Switch_Domain.Checked = setXml.getValue(xmlFile, "/setting/switchuser/flg")
+            '設定画面データ
+            SettingDialog.TextBox_Software_Pass.Text = MyEncrypt.DecryptString(setXml.getValue(xmlFile, "/setting/path/apppath"), KEY)
+            SettingDialog.TextBox_Switch_User.Text = MyEncrypt.DecryptString(setXml.getValue(xmlFile, "/setting/switchuser/user"), KEY)
+            SettingDialog.MaskedTextBox_Switch_Pass.Text = MyEncrypt.DecryptString(setXml.getValue(xmlFile, "/setting/switchuser/password"), KEY)
+            SettingDialog.TextBox_Switch_Domain.Text = MyEncrypt.DecryptString(setXml.getValue(xmlFile, "/setting/switchuser/domain"), KEY)
+            SettingDialog.CheckBox_Switch_Domain.Checked = setXml.getValue(xmlFile, "/setting/switchuser/flg")
 
+            If ComboBox_Unlock_User.Text = "フルアクセス" Then
                 'フィルター設定
                 SettingDialog.CheckBox_EXE.Checked = setXml.getValue(xmlFile, "/setting/filter/exe")
                 SettingDialog.CheckBox_MSI.Checked = setXml.getValue(xmlFile, "/setting/filter/msi")
@@ -107,7 +107,7 @@ Public Class LoginDialog
             Select Case ComboBox_Unlock_User.Text
                 Case "フルアクセス"
                     'フルアクセスとした場合のパスワードチェック
-                    If MaskedTextBox_Unlock_Pass.Text = MyEncrypt.DecryptString(setXml.getValue(xmlFile, "/setting/auth/full"), "ENCRYPTION_KEY_PLACEHOLDER") Then
+                    If MaskedTextBox_Unlock_Pass.Text = MyEncrypt.DecryptString(setXml.getValue(xmlFile, "/setting/auth/full"), KEY) Then
                         Return True
                     Else
                         MessageBox.Show("パスワードが間違っています", "メッセージ", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -115,7 +115,7 @@ Public Class LoginDialog
                     End If
                 Case "拡張子フィルター"
                     '拡張子フィルターとした場合のパスワードチェック
-                    If MaskedTextBox_Unlock_Pass.Text = MyEncrypt.DecryptString(setXml.getValue(xmlFile, "/setting/auth/filter"), "ENCRYPTION_KEY_PLACEHOLDER") Then
+                    If MaskedTextBox_Unlock_Pass.Text = MyEncrypt.DecryptString(setXml.getValue(xmlFile, "/setting/auth/filter"), KEY) Then
                     Else
                         MessageBox.Show("パスワードが間違っています", "メッセージ", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False
@@ -144,7 +144,7 @@ Public Class LoginDialog
             Dim xmlFile As String = myFunc.AppPath() + "\admin\Property.xml"
             If MaskedTextBox_New_Pass1.Text = MaskedTextBox_New_Pass2.Text Then
                 If ComboBox_Unlock_User.Text = "フルアクセス" Then
-                    If setXml.setValue(xmlFile, "/setting/auth/full", MyEncrypt.EncryptString(MaskedTextBox_New_Pass1.Text, "ENCRYPTION_KEY_PLACEHOLDER")) = True Then
+                    If setXml.setValue(xmlFile, "/setting/auth/full", MyEncrypt.EncryptString(MaskedTextBox_New_Pass1.Text, KEY)) = True Then
                         MaskedTextBox_New_Pass1.Text = Nothing
                         MaskedTextBox_New_Pass2.Text = Nothing
                         MaskedTextBox_Unlock_Pass.Text = Nothing
@@ -153,7 +153,7 @@ Public Class LoginDialog
                     End If
                 End If
                 If ComboBox_Unlock_User.Text = "拡張子フィルター" Then
-                    If setXml.setValue(xmlFile, "/setting/auth/filter", MyEncrypt.EncryptString(MaskedTextBox_New_Pass1.Text, "ENCRYPTION_KEY_PLACEHOLDER")) = True Then
+                    If setXml.setValue(xmlFile, "/setting/auth/filter", MyEncrypt.EncryptString(MaskedTextBox_New_Pass1.Text, KEY)) = True Then
                         MaskedTextBox_New_Pass1.Text = Nothing
                         MaskedTextBox_New_Pass2.Text = Nothing
                         MaskedTextBox_Unlock_Pass.Text = Nothing

@@ -96,7 +96,7 @@ Public Class Main
             Dim propertyXmlPath As String = MyFunc.AppPath & "\admin\Property.xml"
 
             'モジュール配置フォルダーのパス取得
-            Dim DoAppPath As String = MyEncrypt.DecryptString(SetXml.getValue(propertyXmlPath, "/setting/path/apppath"), "blackcoffee")
+            Dim DoAppPath As String = MyEncrypt.DecryptString(SetXml.getValue(propertyXmlPath, "/setting/path/apppath"), KEY)
 
             'モジュール配置フォルダーのパスの補正
             If DoAppPath = "<モジュール配置フォルダーのパスを入力>" Then
@@ -219,17 +219,17 @@ Public Class Main
             End If
 
             '昇格ユーザ名取得
-            Dim UserName As String = MyEncrypt.DecryptString(SetXml.getValue(propertyXmlPath, "/setting/switchuser/user"), "blackcoffee")
+            Dim UserName As String = MyEncrypt.DecryptString(SetXml.getValue(propertyXmlPath, "/setting/switchuser/user"), KEY)
 
             '昇格パスワード
-            Dim Password As String = MyEncrypt.DecryptString(SetXml.getValue(propertyXmlPath, "/setting/switchuser/password"), "blackcoffee")
+            Dim Password As String = MyEncrypt.DecryptString(SetXml.getValue(propertyXmlPath, "/setting/switchuser/password"), KEY)
 
             '昇格ドメイン
-            Domain = MyEncrypt.DecryptString(SetXml.getValue(propertyXmlPath, "/setting/switchuser/domain"), "blackcoffee")
+            Domain = MyEncrypt.DecryptString(SetXml.getValue(propertyXmlPath, "/setting/switchuser/domain"), KEY)
 
             'ドメインが設定されていない場合ローカルマシン名をドメインとする
             If SetXml.getValue(propertyXmlPath, "/setting/switchuser/flg") = "0" Then
-                Domain = MyEncrypt.DecryptString(SetXml.getValue(propertyXmlPath, "/setting/switchuser/domain"), "blackcoffee")
+                Domain = MyEncrypt.DecryptString(SetXml.getValue(propertyXmlPath, "/setting/switchuser/domain"), KEY)
             Else
                 Domain = MyFunc.MachineName
             End If

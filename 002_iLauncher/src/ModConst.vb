@@ -22,7 +22,7 @@ Module ModConst
 
 
     'キー
-    Public Const KEY As String = "YOUR_KEY_HERE"
+    Public Const KEY As String = "blackcoffee"
 
     '設定値情報
     '登録権限チェック

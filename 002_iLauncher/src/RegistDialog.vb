@@ -66,38 +66,38 @@ Public Class RegistDialog
             str = Nothing
 
             str = str & "購　入　者　：　" & _
-                        MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/reg"), "ENCRYPTION_KEY") & _
+                        MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/reg"), KEY) & _
                         vbCrLf
 
             str = str & "購　入　数　：　" & _
-                        MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/num"), "ENCRYPTION_KEY") & _
+                        MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/num"), KEY) & _
                         vbCrLf
 
             str = str & "導　入　日　：　" & _
-                        MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/day1"), "ENCRYPTION_KEY") & vbCrLf
+                        MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/day1"), KEY) & vbCrLf
 
             str = str & "試用終了日　：　" & _
-                        MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/day2"), "ENCRYPTION_KEY") & vbCrLf
+                        MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/day2"), KEY) & vbCrLf
 
             str = str & "設定マシン　：　" & _
-                        MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/name"), "ENCRYPTION_KEY") & vbCrLf
+                        MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/name"), KEY) & vbCrLf
 
             str = str & "起動マシン　：　" & _
                         MyFunc.MachineName & vbCrLf
 
             str = str & vbCrLf
 
-            If MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/day2"), "ENCRYPTION_KEY") <> "初期状態" AndAlso _
-                MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/day2"), "ENCRYPTION_KEY") <> "登録済み" AndAlso _
-                DateTime.Today > CDate(MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/day2"), "ENCRYPTION_KEY")) Then
+            If MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/day2"), KEY) <> "初期状態" AndAlso _
+                MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/day2"), KEY) <> "登録済み" AndAlso _
+                DateTime.Today > CDate(MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/day2"), KEY)) Then
                 str = str & "試用期間が終了しています。" & vbCrLf
                 str = str & "継続して使用する場合は購入をお願いします。" & vbCrLf
                 str = str & vbCrLf
             End If
 
-            If MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/num"), "ENCRYPTION_KEY") <> "未購入状態" AndAlso _
-               MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/num"), "ENCRYPTION_KEY") = "1" AndAlso _
-               MyFunc.MachineName <> MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/name"), "ENCRYPTION_KEY") Then
+            If MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/num"), KEY) <> "未購入状態" AndAlso _
+               MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/num"), KEY) = "1" AndAlso _
+               MyFunc.MachineName <> MyEncrypt.DecryptString(mXml.getValue(setFile, "/setting/reg/name"), KEY) Then
                 str = str & "初回設定時と異なるマシンで起動されています。" & vbCrLf
                 str = str & "ライセンス状態をご確認下さい。" & vbCrLf
                 str = str & vbCrLf
@@ -156,8 +156,8 @@ Public Class RegistDialog
             If mXml.setValue(setFile, "/setting/reg/reg", Ary(1)) = False Then Flg = False
             If mXml.setValue(setFile, "/setting/reg/num", Ary(2)) = False Then Flg = False
             If mXml.setValue(setFile, "/setting/reg/day1", Ary(0)) = False Then Flg = False
-            If mXml.setValue(setFile, "/setting/reg/day2", MyEncrypt.EncryptString("登録済み", "ENCRYPTION_KEY")) = False Then Flg = False
-            If mXml.setValue(setFile, "/setting/reg/name", MyEncrypt.EncryptString(MyFunc.MachineName(), "ENCRYPTION_KEY")) = False Then Flg = False
+            If mXml.setValue(setFile, "/setting/reg/day2", MyEncrypt.EncryptString("登録済み", KEY)) = False Then Flg = False
+            If mXml.setValue(setFile, "/setting/reg/name", MyEncrypt.EncryptString(MyFunc.MachineName(), KEY)) = False Then Flg = False
 
             ret = Flg
 

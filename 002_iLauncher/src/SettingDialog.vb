@@ -29,7 +29,7 @@ Public Class SettingDialog
             Dim XMLPath As String = func.AppPath() & "\admin\Property.xml"
             ' The saved folder is encrypted and must be decrypted with the same key OK_Button uses
             ' to write it.
-            Dim ModulePath As String = MyEncrypt.DecryptString(objSetXml.getValue(XMLPath, "/setting/path/apppath"), "<encryption-key>")
+            Dim ModulePath As String = MyEncrypt.DecryptString(objSetXml.getValue(XMLPath, "/setting/path/apppath"), KEY)
             If IO.Directory.Exists(ModulePath) Then
                 ' The browser opens at the saved folder only if that folder still exists.
                 objDialog.SelectedPath = ModulePath
@@ -94,13 +94,13 @@ Public Class SettingDialog
             ' Only an existing folder is saved. Otherwise the placeholder text is stored,
             ' encrypted like a real path.
             If IO.Directory.Exists(TextBox_Software_Pass.Text) Then strEnApp = TextBox_Software_Pass.Text
-            If objSetXml.setValue(XMLPath, "/setting/path/apppath", MyEncrypt.EncryptString(strEnApp, "<encryption-key>")) = False Then Result = "設定の更新に失敗しました"
+            If objSetXml.setValue(XMLPath, "/setting/path/apppath", MyEncrypt.EncryptString(strEnApp, KEY)) = False Then Result = "設定の更新に失敗しました"
 
-            If objSetXml.setValue(XMLPath, "/setting/switchuser/user", MyEncrypt.EncryptString(TextBox_Switch_User.Text, "<encryption-key>")) = False Then Result = "設定の更新に失敗しました"
+            If objSetXml.setValue(XMLPath, "/setting/switchuser/user", MyEncrypt.EncryptString(TextBox_Switch_User.Text, KEY)) = False Then Result = "設定の更新に失敗しました"
 
-            If objSetXml.setValue(XMLPath, "/setting/switchuser/password", MyEncrypt.EncryptString(MaskedTextBox_Switch_Pass.Text, "<encryption-key>")) = False Then Result = "設定の更新に失敗しました"
+            If objSetXml.setValue(XMLPath, "/setting/switchuser/password", MyEncrypt.EncryptString(MaskedTextBox_Switch_Pass.Text, KEY)) = False Then Result = "設定の更新に失敗しました"
 
-            If objSetXml.setValue(XMLPath, "/setting/switchuser/domain", MyEncrypt.EncryptString(TextBox_Switch_Domain.Text, "<encryption-key>")) = False Then Result = "設定の更新に失敗しました"
+            If objSetXml.setValue(XMLPath, "/setting/switchuser/domain", MyEncrypt.EncryptString(TextBox_Switch_Domain.Text, KEY)) = False Then Result = "設定の更新に失敗しました"
 
             ' Flags are stored as plain "0"/"1", unlike the path and credentials. Readers compare
             ' them with "1".
@@ -143,14 +143,14 @@ Public Class SettingDialog
 
             ' The "初期状態" marker is replaced only once. day1 becomes today and day2 becomes today
             ' plus 30 days, both as culture-dependent short date strings.
-            If MyEncrypt.DecryptString(objSetXml.getValue(XMLPath, "/setting/reg/day1"), "<encryption-key>") = "初期状態" Then
-                If objSetXml.setValue(XMLPath, "/setting/reg/day1", MyEncrypt.EncryptString(System.DateTime.Today.ToShortDateString, "<encryption-key>")) = False Then Result = "設定の更新に失敗しました"
-                If objSetXml.setValue(XMLPath, "/setting/reg/day2", MyEncrypt.EncryptString(System.DateTime.Today.AddDays(30).ToShortDateString, "<encryption-key>")) = False Then Result = "設定の更新に失敗しました"
+            If MyEncrypt.DecryptString(objSetXml.getValue(XMLPath, "/setting/reg/day1"), KEY) = "初期状態" Then
+                If objSetXml.setValue(XMLPath, "/setting/reg/day1", MyEncrypt.EncryptString(System.DateTime.Today.ToShortDateString, KEY)) = False Then Result = "設定の更新に失敗しました"
+                If objSetXml.setValue(XMLPath, "/setting/reg/day2", MyEncrypt.EncryptString(System.DateTime.Today.AddDays(30).ToShortDateString, KEY)) = False Then Result = "設定の更新に失敗しました"
             End If
             ' The machine name is recorded only while the marker is still present, so later saves
             ' keep the first name.
-            If MyEncrypt.DecryptString(objSetXml.getValue(XMLPath, "/setting/reg/name"), "<encryption-key>") = "初期状態" Then
-                If objSetXml.setValue(XMLPath, "/setting/reg/name", MyEncrypt.EncryptString(func.MachineName(), "<encryption-key>")) = False Then Result = "設定の更新に失敗しました"
+            If MyEncrypt.DecryptString(objSetXml.getValue(XMLPath, "/setting/reg/name"), KEY) = "初期状態" Then
+                If objSetXml.setValue(XMLPath, "/setting/reg/name", MyEncrypt.EncryptString(func.MachineName(), KEY)) = False Then Result = "設定の更新に失敗しました"
             End If
             formfunc.MessageInfo(Result)
         Catch ex As Exception
@@ -210,7 +210,7 @@ Public Class SettingDialog
                 ' again, wrapped in quotes, and matched against each stored line. An entry is
                 ' dropped only if encrypting the same path gives the same text it was stored with.
                 ' Every matching line is removed, so duplicates go together.
-                If Line <> """" & MyEncrypt.EncryptString(ListBox_Perm_Software.SelectedItem.ToString, "<encryption-key>") & """" Then
+                If Line <> """" & MyEncrypt.EncryptString(ListBox_Perm_Software.SelectedItem.ToString, KEY) & """" Then
                     ' Kept lines are rewritten with CRLF endings. If the last entry is removed,
                     ' the buffer stays Nothing.
                     ArrayList.Add(Line & vbCrLf)
@@ -348,7 +348,7 @@ Public Class SettingDialog
             If FilePath = Nothing Then Exit Sub
             ' Only the encrypted form is stored. The plain path stays in the text box for the icon
             ' lookup below.
-            FilePath = MyEncrypt.EncryptString(FilePath, "<encryption-key>")
+            FilePath = MyEncrypt.EncryptString(FilePath, KEY)
             SetExecuteFile(FilePath)
             GetExecuteFile()
             GetIconImage(TextBox_Add_Sofrware.Text)
@@ -423,7 +423,7 @@ Public Class SettingDialog
             Do While Reader.Peek() >= 0
                 ' All double quotes are stripped before decrypting. This only yields the stored
                 ' value when the ciphertext itself holds no quote character.
-                ListBox_Perm_Software.Items.Add(MyEncrypt.DecryptString(Replace(Reader.ReadLine(), """", ""), "<encryption-key>"))
+                ListBox_Perm_Software.Items.Add(MyEncrypt.DecryptString(Replace(Reader.ReadLine(), """", ""), KEY))
             Loop
             Reader.Close()
             Return True
@@ -552,7 +552,7 @@ Public Class SettingDialog
             '実行ファイルのパスを指定
             wsl.TargetPath = strTargetPath
             'コマンドライン引数を指定
-            wsl.Arguments = """" & MyEncrypt.EncryptString(Me.ListBox_Perm_Software.SelectedItem.ToString, "<encryption-key>") & """"
+            wsl.Arguments = """" & MyEncrypt.EncryptString(Me.ListBox_Perm_Software.SelectedItem.ToString, KEY) & """"
             '作業フォルダを指定
             wsl.WorkingDirectory = Application.StartupPath
             'ウィンドウ状態を指定

@@ -1,0 +1,1 @@
+MsgBox WScript.Arguments(0), vbExclamation, "InstallLauncher"
