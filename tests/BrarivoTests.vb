@@ -6,10 +6,6 @@ Imports iLauncher
 Public Class BrarivoTests
     Inherits FormTest
 
-    Private Function Line(ByVal program As String) As String
-        Return """" & MyEncrypt.EncryptString(program, Key) & """"
-    End Function
-
     'brarivo.exe を引数 (ショートカットの Arguments の形) で起動し、標準エラーを返す
     Private Function RunBrarivo(ByVal arguments As String) As String
         Dim info As New ProcessStartInfo("mono", """" & Path.Combine(AppDir(), "brarivo.exe") & """ " & arguments)
@@ -22,13 +18,6 @@ Public Class BrarivoTests
         End Using
     End Function
 
-    Private Sub SaveSwitchUser(ByVal localAccount As Boolean)
-        SetSecret("/setting/switchuser/user", "installer")
-        SetSecret("/setting/switchuser/password", "secret")
-        SetSecret("/setting/switchuser/domain", "CORP")
-        Xml.setValue(XmlFile, "/setting/switchuser/flg", If(localAccount, "1", "0"))
-    End Sub
-
     <Fact>
     Public Sub ShortcutFromTheSettingsStartsThePermittedProgramThroughBrarivo()
         Dim marker As String = Path.Combine(Work, "ran")
@@ -36,9 +25,7 @@ Public Class BrarivoTests
         File.WriteAllText(ExecuteFile, Line(setup) & vbCrLf)
         SaveSwitchUser(localAccount:=False)
         Dim setting As SettingDialog = OpenSettings()
-        Find(Of TabControl)(setting, "TabControl_Setting").SelectedIndex = 1
-        Application.DoEvents()
-        Dim list As ListBox = Find(Of ListBox)(setting, "ListBox_Perm_Software")
+        Dim list As ListBox = ShortcutTab(setting)
         list.SelectedItem = setup
 
         Assert.Equal({"ショートカットを作成しました"}, Answer(Sub() Find(Of Button)(setting, "Button_Exec_Shortcut").PerformClick()))
@@ -57,9 +44,7 @@ Public Class BrarivoTests
         Dim setup As String = MakeFile("SETUP.EXE")
         File.WriteAllText(ExecuteFile, Line(setup) & vbCrLf)
         Dim setting As SettingDialog = OpenSettings()
-        Find(Of TabControl)(setting, "TabControl_Setting").SelectedIndex = 1
-        Application.DoEvents()
-        Dim list As ListBox = Find(Of ListBox)(setting, "ListBox_Perm_Software")
+        Dim list As ListBox = ShortcutTab(setting)
         Dim shortcut As String = Path.Combine(Desktop, "SETUP.lnk")
 
         Assert.Equal({"作成対象が選択されていません！"}, Answer(Sub() DoubleClick(list)))
@@ -88,11 +73,7 @@ Public Class BrarivoTests
 
     <Fact>
     Public Sub BrarivoGivesEachTypeItsCommandLineAndALocalAccountTheMachineName()
-        Dim expected As New Dictionary(Of String, String) From {
-            {MakeFile("A.MSI"), "msiexec.exe /i """},
-            {MakeFile("B.CMD"), "cmd.exe /c """},
-            {MakeFile("C.BAT"), "cmd.exe /c """},
-            {MakeFile("D.VBS"), "wscript.exe """}}
+        Dim expected As Dictionary(Of String, String) = MakeInstallers()
         File.WriteAllLines(ExecuteFile, expected.Keys.Select(AddressOf Line))
         SaveSwitchUser(localAccount:=True)
 

@@ -23,9 +23,7 @@ Public Class LoginTests
     <Fact>
     Public Sub FilterModeLimitsTheSettingsAndItsSaveKeepsFolderAndSwitchUser()
         SetSecret("/setting/path/apppath", Work)
-        SetSecret("/setting/switchuser/user", "installer")
-        SetSecret("/setting/switchuser/password", "secret")
-        SetSecret("/setting/switchuser/domain", "CORP")
+        SaveSwitchUser(localAccount:=False)
 
         ShowSettings(OpenLogin("拡張子フィルター", "filter"))
         Dim setting As SettingDialog = OpenForm(Of SettingDialog)()

@@ -17,14 +17,6 @@ Public Class MainTests
         Return Answer(Sub() ClickMenu(main.ContextMenuStrip.Items, "インストールToolStripMenuItem"))
     End Function
 
-    Private Sub SaveSwitchUser(ByVal localAccount As Boolean)
-        SetSecret("/setting/path/apppath", Work)
-        SetSecret("/setting/switchuser/user", "installer")
-        SetSecret("/setting/switchuser/password", "secret")
-        SetSecret("/setting/switchuser/domain", "CORP")
-        Xml.setValue(XmlFile, "/setting/switchuser/flg", If(localAccount, "1", "0"))
-    End Sub
-
     <Fact>
     Public Sub ListsTheAllowedInstallersOfTheModuleFolderAndReloads()
         Dim setup As String = MakeFile("SETUP.EXE")
@@ -74,6 +66,7 @@ Public Class MainTests
     Public Sub DoubleClickStartsTheChosenExeAsTheSwitchUserWithTheSavedDomain()
         Dim marker As String = Path.Combine(Work, "ran")
         Dim setup As String = MakeFile("SETUP.EXE", "#!/bin/sh" & vbLf & "echo ran > '" & marker & "'" & vbLf)
+        SetSecret("/setting/path/apppath", Work)
         SaveSwitchUser(localAccount:=False)
         Dim main As Form = StartMain()
         List(main).SelectedItem = setup
@@ -88,11 +81,8 @@ Public Class MainTests
 
     <Fact>
     Public Sub InstallGivesEachTypeItsCommandLineAndALocalAccountTheMachineName()
-        Dim expected As New Dictionary(Of String, String) From {
-            {MakeFile("A.MSI"), "msiexec.exe /i """},
-            {MakeFile("B.CMD"), "cmd.exe /c """},
-            {MakeFile("C.BAT"), "cmd.exe /c """},
-            {MakeFile("D.VBS"), "wscript.exe """}}
+        Dim expected As Dictionary(Of String, String) = MakeInstallers()
+        SetSecret("/setting/path/apppath", Work)
         SaveSwitchUser(localAccount:=True)
         Dim main As Form = StartMain()
 

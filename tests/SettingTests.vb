@@ -12,17 +12,6 @@ Public Class SettingTests
         End If
     End Sub
 
-    'admin\Execute の 1 行 (暗号化して引用符で囲む)
-    Private Function Line(ByVal program As String) As String
-        Return """" & MyEncrypt.EncryptString(program, Key) & """"
-    End Function
-
-    Private Function ShortcutTab(ByVal setting As SettingDialog) As ListBox
-        Find(Of TabControl)(setting, "TabControl_Setting").SelectedIndex = 1
-        Application.DoEvents()
-        Return Find(Of ListBox)(setting, "ListBox_Perm_Software")
-    End Function
-
     <Fact>
     Public Sub OkSavesTheInstallTabAndTheFirstSaveStartsTheTrial()
         Dim setting As SettingDialog = OpenSettings()

@@ -57,6 +57,13 @@ Public Module Ui
         Return OpenForm(Of iLauncher.SettingDialog)()
     End Function
 
+    '設定画面のショートカットタブを開き、許可登録済みアプリケーションの一覧を返す
+    Public Function ShortcutTab(ByVal setting As iLauncher.SettingDialog) As ListBox
+        Find(Of TabControl)(setting, "TabControl_Setting").SelectedIndex = 1
+        Application.DoEvents()
+        Return Find(Of ListBox)(setting, "ListBox_Perm_Software")
+    End Function
+
     '表示中のフォーム
     Public Function OpenForm(Of T As Form)() As T
         Application.DoEvents()
@@ -183,6 +190,28 @@ Public MustInherit Class FormTest
 
     'iLauncher の ModConst.KEY
     Protected Shared ReadOnly Key As String = ConstValue(GetType(iLauncher.Main), "KEY")
+
+    'スイッチユーザー installer / secret / CORP を保存する
+    Protected Sub SaveSwitchUser(ByVal localAccount As Boolean)
+        SetSecret("/setting/switchuser/user", "installer")
+        SetSecret("/setting/switchuser/password", "secret")
+        SetSecret("/setting/switchuser/domain", "CORP")
+        Xml.setValue(XmlFile, "/setting/switchuser/flg", If(localAccount, "1", "0"))
+    End Sub
+
+    'admin\Execute の 1 行 (暗号化して引用符で囲む)
+    Protected Function Line(ByVal program As String) As String
+        Return """" & MyEncrypt.EncryptString(program, Key) & """"
+    End Function
+
+    'EXE 以外のインストーラと、その実行文字列の始まり
+    Protected Function MakeInstallers() As Dictionary(Of String, String)
+        Return New Dictionary(Of String, String) From {
+            {MakeFile("A.MSI"), "msiexec.exe /i """},
+            {MakeFile("B.CMD"), "cmd.exe /c """},
+            {MakeFile("C.BAT"), "cmd.exe /c """},
+            {MakeFile("D.VBS"), "wscript.exe """}}
+    End Function
 
     '一時フォルダーに実行可能なファイルを作る
     Protected Function MakeFile(ByVal name As String, Optional ByVal script As String = "#!/bin/sh" & vbLf) As String
