@@ -1,5 +1,5 @@
 ''' <summary>
-''' ジョブが頼る規則: 設定ファイルの読み書きと、両プログラムに共通の暗号化キー
+''' ジョブが頼る規則: 設定ファイルの読み書き、両プログラムに共通の暗号化キーと MyFunc の補助
 ''' </summary>
 Public Class RuleTests
     Inherits FormTest
@@ -24,6 +24,79 @@ Public Class RuleTests
         Dim secret As String = MyEncrypt.EncryptString("/opt/インストーラ/SETUP.EXE", Key)
         Assert.Equal("/opt/インストーラ/SETUP.EXE", MyEncrypt.DecryptString(secret, Key))
         Assert.NotEqual("/opt/インストーラ/SETUP.EXE", MyEncrypt.DecryptString(secret, "another key"))
+    End Sub
+
+    <Fact>
+    Public Sub CreateTextLeavesTheFileFreeForTheNextWrite()
+        Dim text As String = Path.Combine(Work, "new.txt")
+        File.WriteAllText(text, "old")
+        Assert.True(New MyFunc().CreateText(text))
+        File.AppendAllText(text, "new")
+        Assert.Equal("new", File.ReadAllText(text))
+    End Sub
+
+    <Fact>
+    Public Sub CommandWaitsForABatchThatPrintsMoreThanThePipeHolds()
+        Dim marker As String = Path.Combine(Work, "done")
+        Dim batch As String = MakeFile("NOISY.BAT", "#!/bin/sh" & vbLf & "head -c 300000 /dev/zero | tr '\0' x" & vbLf & "echo done > '" & marker & "'" & vbLf)
+        Dim run As Threading.Tasks.Task(Of Boolean) = Threading.Tasks.Task.Run(Function() New MyFunc().Command(batch, 1))
+        Assert.True(run.Wait(30000))
+        Assert.True(run.Result)
+        Assert.True(File.Exists(marker))
+    End Sub
+
+    <Fact>
+    Public Sub ConnectClosesTheConnectionItTested()
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        listener.Start()
+        Try
+            Dim port As Integer = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
+            Assert.True(New MyFunc().connect(Net.IPAddress.Loopback.ToString(), port))
+            Using peer As Net.Sockets.TcpClient = listener.AcceptTcpClient()
+                peer.ReceiveTimeout = 5000
+                Assert.Equal(0, peer.GetStream().Read(New Byte(0) {}, 0, 1))
+            End Using
+        Finally
+            listener.Stop()
+        End Try
+    End Sub
+
+    'HKEY_LOCAL_MACHINE は tests/run.sh の MONO_REGISTRY_PATH (一時フォルダー) にある
+    <Fact>
+    Public Sub GetRegValueFindsTheValueBesideSubkeysAndUnderEverySubkey()
+        Dim root As String = "SOFTWARE\iLauncherTest_" & Guid.NewGuid().ToString("N")
+        Try
+            Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(root)
+                key.SetValue("InstallDir", "/opt/root")
+                key.CreateSubKey("Child").Close()
+            End Using
+            Dim fnc As New MyFunc()
+            Dim found As String = Nothing
+            fnc.GetRegValue(root, "InstallDir", found)
+            Assert.Equal("/opt/root", found)
+
+            '値はレジストリが最後に列挙するサブキーにだけある
+            Using vendor As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(root & "\Vendor")
+                vendor.CreateSubKey("First").Close()
+                vendor.CreateSubKey("Second").Close()
+                Using last As Microsoft.Win32.RegistryKey = vendor.OpenSubKey(vendor.GetSubKeyNames().Last(), True)
+                    last.SetValue("InstallDir", "/opt/last")
+                End Using
+            End Using
+            found = Nothing
+            fnc.GetRegValue(root & "\Vendor", "InstallDir", found)
+            Assert.Equal("/opt/last", found)
+        Finally
+            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(root)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PartitionStringBSplitsFromTheFirstByteEveryTimeAndRepeatsNoByte()
+        Dim fnc As New MyFunc()
+        Assert.Equal("\", fnc.LeftB("\\server\share", 1))
+        Assert.Equal("abc" & vbCrLf & ">def" & vbCrLf & ">g", fnc.PartitionStringB("abcdefg", 3, ">"))
+        Assert.Equal("abc" & vbCrLf & ">def" & vbCrLf & ">", fnc.PartitionStringB("abcdef", 3, ">"))
     End Sub
 
 End Class

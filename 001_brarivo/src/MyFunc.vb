@@ -11,8 +11,8 @@ Public Class MyFunc
 
     ''' <summary>
     ''' Current 1-based byte position that PartitionStringB uses as the start of each chunk. MidB
-    ''' moves it forward after every call, including calls made through LeftB. Nothing in this class
-    ''' sets it back to 1, so results depend on earlier calls on the same instance.
+    ''' moves it forward after every call, including calls made through LeftB. PartitionStringB
+    ''' sets it back to 1 before it splits.
     ''' </summary>
     Private byteStart As Integer = 1
     '★★★拡張子変更★★★
@@ -110,7 +110,7 @@ Public Class MyFunc
         Try
 
             ' An existing file is truncated to empty.
-            System.IO.File.CreateText(FileName)
+            System.IO.File.CreateText(FileName).Close()
             Return True
         Catch ex As Exception
             Return False
@@ -424,13 +424,14 @@ Public Class MyFunc
             Dim iPS, i As Integer
             Dim tmpStream As String = Nothing
             ' Lengths here are Shift-JIS byte counts, and each chunk starts at byteStart, which
-            ' MidB moves forward.
+            ' MidB moves forward. The tail starts where the last chunk ended.
+            byteStart = 1
             If LenB(Stream) > ByteS Then
                 Math.DivRem(LenB(Stream), ByteS, iPS)
                 For i = 1 To (LenB(Stream) - iPS) / ByteS
                     tmpStream = tmpStream & MidB(Stream, byteStart, ByteS) & vbCrLf & Lap
                 Next
-                tmpStream = tmpStream & MidB(Stream, i * ByteS - ByteS, 0)
+                If byteStart <= LenB(Stream) Then tmpStream = tmpStream & MidB(Stream, byteStart, 0)
             Else
                 tmpStream = Stream
             End If
@@ -505,7 +506,7 @@ Public Class MyFunc
 
         'バイト配列を文字列に戻す
         Dim sret As String = enc.GetString(bdt)
-        iByteSize2 = Encoding.GetEncoding("Shift_JIS").GetByteCount(sret) - iStart + 1
+        iByteSize2 = Encoding.GetEncoding("Shift_JIS").GetByteCount(sret)
         'bdt が空白 Or 最終バイトは半角なのに全角であることが判明した場合
         If Asc(Right(sret, 1)) = 0 Then
             ' When the last decoded character has code 0, it is dropped and byteStart advances by
@@ -547,7 +548,8 @@ Public Class MyFunc
 
             '起動する
             p = Process.Start(psi)
-
+            '出力を読み捨てる (パイプが一杯になるとバッチが止まる)
+            p.BeginOutputReadLine()
 
             ' Only 1 waits for the batch to finish. True means the process started; its exit code
             ' is not checked.
@@ -572,6 +574,7 @@ Public Class MyFunc
             ' True means the connection was accepted. Refusal, timeout and name errors all give
             ' False.
             tcp.Connect(IpAddr, Port)
+            tcp.Close()
             Return True
         Catch ex As Exception
             Return False
@@ -614,9 +617,9 @@ Public Class MyFunc
     Public Sub GetRegValue(ByVal BaseKey As String _
                            , ByVal SubKey As String _
                            , ByRef RetValuse As String)
+        Dim baseRegistryKey As Microsoft.Win32.RegistryKey = Nothing
         Try
 
-            Dim baseRegistryKey As Microsoft.Win32.RegistryKey
             Dim subKeyName As String
             Dim valueName As String
             Dim subKeyNames As String()
@@ -634,26 +637,26 @@ Public Class MyFunc
                 For Each valueName In valueNames
                     tmpSubKey = baseRegistryKey.GetValue(SubKey)
                     If tmpSubKey <> Nothing Then
+                        RetValuse = tmpSubKey
                         Exit Sub
 
                     End If
                 Next
 
-                BaseKey = BaseKey & "\" & subKeyName
-                GetRegValue(BaseKey, SubKey, RetValuse)
+                GetRegValue(BaseKey & "\" & subKeyName, SubKey, RetValuse)
             Next
             For Each valueName In valueNames
                 tmpSubKey = baseRegistryKey.GetValue(SubKey)
                 If tmpSubKey <> Nothing Then
-                    ' This is the only place RetValuse is written. When nothing is found, the
-                    ' caller's value stays as it was.
+                    ' When nothing is found, the caller's value stays as it was.
                     RetValuse = tmpSubKey
                     Exit Sub
                 End If
             Next
-            baseRegistryKey.Close()
         Catch ex As Exception
             Exit Sub
+        Finally
+            If Not baseRegistryKey Is Nothing Then baseRegistryKey.Close()
         End Try
 
     End Sub

@@ -49,6 +49,7 @@ Public Class SetXml
                                 , ByVal XmlElementPass As String _
                                 , ByVal XmlElement As String _
                                 , ByVal XmlValue As String) As Boolean
+        Dim fs As IO.FileStream = Nothing
         Try
 
 
@@ -58,7 +59,7 @@ Public Class SetXml
             ' Mode Open requires the file to exist; otherwise the error is logged and False
             ' returned. The stream must be closed before Save, which opens the same path for
             ' writing.
-            Dim fs As New IO.FileStream(XmlFilePass, IO.FileMode.Open, IO.FileAccess.ReadWrite)
+            fs = New IO.FileStream(XmlFilePass, IO.FileMode.Open, IO.FileAccess.ReadWrite)
             Xml.Load(fs)
 
             '要素を追加する対象の要素をすべて検索
@@ -80,6 +81,7 @@ Public Class SetXml
             Xml.Save(XmlFilePass)
             Return True
         Catch ex As Exception
+            If Not fs Is Nothing Then fs.Close()
             Dim myFunc As New MyFunc
             myFunc.CreateLog("Exception" & vbTab & Me.GetType().ToString() & ".setElement" & vbTab & ex.Message)
             Return False
@@ -92,11 +94,12 @@ Public Class SetXml
     Public Function setValue(ByVal XmlFilePass As String _
                              , ByVal XmlElementPass As String _
                              , ByVal XmlValue As String) As Boolean
+        Dim fs As IO.FileStream = Nothing
         Try
 
             Dim Xml As New XmlDocument()
             Xml.XmlResolver = Nothing
-            Dim fs As New IO.FileStream(XmlFilePass, IO.FileMode.Open, IO.FileAccess.ReadWrite)
+            fs = New IO.FileStream(XmlFilePass, IO.FileMode.Open, IO.FileAccess.ReadWrite)
             Xml.Load(fs)
 
             '値を設定する要素をすべて検索
@@ -114,6 +117,7 @@ Public Class SetXml
             Xml.Save(XmlFilePass)
             Return True
         Catch ex As Exception
+            If Not fs Is Nothing Then fs.Close()
             Dim myFunc As New MyFunc
             myFunc.CreateLog("Exception" & vbTab & Me.GetType().ToString() & ".setValue" & vbTab & ex.Message)
             Return False

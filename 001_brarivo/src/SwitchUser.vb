@@ -71,10 +71,10 @@ Public Class SwitchUser
         Public dwFlags As Integer
         Public wShowWindow As Short
         Public cbReserved2 As Short
-        Public lpReserved2 As Integer
-        Public hStdInput As Integer
-        Public hStdOutput As Integer
-        Public hStdError As Integer
+        Public lpReserved2 As IntPtr
+        Public hStdInput As IntPtr
+        Public hStdOutput As IntPtr
+        Public hStdError As IntPtr
 
     End Structure
 

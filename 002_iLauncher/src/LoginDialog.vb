@@ -17,7 +17,10 @@ Public Class LoginDialog
         If CheckPassword() Then
             'アクセス権限チェック後、設定画面表示
             '現在の画面を閉じる
-            ShowSettingDialog()
+            If ShowSettingDialog() = False Then
+                Dim myFuncForm As New MyFuncForm()
+                myFuncForm.MessageError("設定画面を表示出来ませんでした")
+            End If
         End If
     End Sub
 

@@ -412,13 +412,14 @@ Public Class SettingDialog
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function GetExecuteFile() As Boolean
+        Dim Reader As StreamReader = Nothing
         Try
             'メニューリストをクリア
             Me.ListBox_Perm_Software.Items.Clear()
             'メニューリストを取得
             Dim func As New MyFunc
             Dim strPath As String = func.AppPath() & "\admin\Execute"
-            Dim Reader As StreamReader = _
+            Reader = _
                 New StreamReader(strPath, System.Text.Encoding.GetEncoding(932))
             Do While Reader.Peek() >= 0
                 ' All double quotes are stripped before decrypting. This only yields the stored
@@ -428,6 +429,7 @@ Public Class SettingDialog
             Reader.Close()
             Return True
         Catch ex As Exception
+            If Not Reader Is Nothing Then Reader.Close()
             Dim func As New MyFunc
             func.CreateLog("Exception" & vbTab & Me.GetType.ToString & ".GetExecuteFile" & vbTab & ex.Message)
             Return False
