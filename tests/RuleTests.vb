@@ -47,12 +47,12 @@ Public Class RuleTests
 
     <Fact>
     Public Sub ConnectClosesTheConnectionItTested()
-        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()
         Try
-            Dim port As Integer = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
-            Assert.True(New MyFunc().connect(Net.IPAddress.Loopback.ToString(), port))
-            Using peer As Net.Sockets.TcpClient = listener.AcceptTcpClient()
+            Dim port As Integer = CType(listener.LocalEndpoint, IPEndPoint).Port
+            Assert.True(New MyFunc().connect(IPAddress.Loopback.ToString(), port))
+            Using peer As TcpClient = listener.AcceptTcpClient()
                 peer.ReceiveTimeout = 5000
                 Assert.Equal(0, peer.GetStream().Read(New Byte(0) {}, 0, 1))
             End Using
@@ -66,7 +66,7 @@ Public Class RuleTests
     Public Sub GetRegValueFindsTheValueBesideSubkeysAndUnderEverySubkey()
         Dim root As String = "SOFTWARE\iLauncherTest_" & Guid.NewGuid().ToString("N")
         Try
-            Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(root)
+            Using key As RegistryKey = Registry.LocalMachine.CreateSubKey(root)
                 key.SetValue("InstallDir", "/opt/root")
                 key.CreateSubKey("Child").Close()
             End Using
@@ -76,10 +76,10 @@ Public Class RuleTests
             Assert.Equal("/opt/root", found)
 
             '値はレジストリが最後に列挙するサブキーにだけある
-            Using vendor As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(root & "\Vendor")
+            Using vendor As RegistryKey = Registry.LocalMachine.CreateSubKey(root & "\Vendor")
                 vendor.CreateSubKey("First").Close()
                 vendor.CreateSubKey("Second").Close()
-                Using last As Microsoft.Win32.RegistryKey = vendor.OpenSubKey(vendor.GetSubKeyNames().Last(), True)
+                Using last As RegistryKey = vendor.OpenSubKey(vendor.GetSubKeyNames().Last(), True)
                     last.SetValue("InstallDir", "/opt/last")
                 End Using
             End Using
@@ -87,7 +87,7 @@ Public Class RuleTests
             fnc.GetRegValue(root & "\Vendor", "InstallDir", found)
             Assert.Equal("/opt/last", found)
         Finally
-            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(root)
+            Registry.LocalMachine.DeleteSubKeyTree(root)
         End Try
     End Sub
 
