@@ -13,7 +13,7 @@ Public Class LoginTests
 
         Dim setting As SettingDialog = OpenForm(Of SettingDialog)()
         Assert.Empty(Application.OpenForms.OfType(Of LoginDialog)())
-        Assert.Equal(Work, Find(Of TextBox)(setting, "TextBox_Software_Pass").Text)
+        Assert.Equal(Work, Find(Of TextBox)(setting, "TextBox_Software_Path").Text)
         Assert.Equal("installer", Find(Of TextBox)(setting, "TextBox_Switch_User").Text)
         Assert.True(Find(Of CheckBox)(setting, "CheckBox_EXE").Checked)
         Assert.False(Find(Of CheckBox)(setting, "CheckBox_MSI").Checked)
@@ -27,7 +27,7 @@ Public Class LoginTests
 
         ShowSettings(OpenLogin("拡張子フィルター", "filter"))
         Dim setting As SettingDialog = OpenForm(Of SettingDialog)()
-        Assert.False(Find(Of GroupBox)(setting, "GroupBox_Software_Pass").Enabled)
+        Assert.False(Find(Of GroupBox)(setting, "GroupBox_Software_Path").Enabled)
         Assert.False(Find(Of GroupBox)(setting, "GroupBox_Switch_User").Enabled)
         Assert.False(Find(Of ListBox)(setting, "ListBox_Perm_Software").Enabled)
         Assert.True(Find(Of GroupBox)(setting, "GroupBox_Extension_Filter").Enabled)

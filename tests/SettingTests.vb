@@ -16,9 +16,9 @@ Public Class SettingTests
     Public Sub OkSavesTheInstallTabAndTheFirstSaveStartsTheTrial()
         Dim setting As SettingDialog = OpenSettings()
         SetSecret("/setting/path/apppath", Work)
-        Find(Of TextBox)(setting, "TextBox_Software_Pass").Text = ""
-        Click(setting, "Button_Software_Pass", file:=Work)
-        Assert.Equal(Work, Find(Of TextBox)(setting, "TextBox_Software_Pass").Text)
+        Find(Of TextBox)(setting, "TextBox_Software_Path").Text = ""
+        Click(setting, "Button_Software_Path", file:=Work)
+        Assert.Equal(Work, Find(Of TextBox)(setting, "TextBox_Software_Path").Text)
         Find(Of TextBox)(setting, "TextBox_Switch_User").Text = "installer"
         Find(Of MaskedTextBox)(setting, "MaskedTextBox_Switch_Pass").Text = "secret"
         Find(Of TextBox)(setting, "TextBox_Switch_Domain").Text = "CORP"
@@ -45,7 +45,7 @@ Public Class SettingTests
         SetSecret("/setting/reg/day2", "2026/01/31")
         SetSecret("/setting/reg/name", "FIRST-PC")
         Dim setting As SettingDialog = OpenSettings()
-        Find(Of TextBox)(setting, "TextBox_Software_Pass").Text = Path.Combine(Work, "missing")
+        Find(Of TextBox)(setting, "TextBox_Software_Path").Text = Path.Combine(Work, "missing")
 
         Click(setting, "OK_Button", "設定を更新しました")
 

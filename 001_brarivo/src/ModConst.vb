@@ -11,7 +11,7 @@ Module ModConst
     Public Const SET_AUTH_REGIST As String = "/setting/auth/regist"
     Public Const SET_AUTH_FULL As String = "/setting/auth/full"
     Public Const SET_AUTH_FILTER As String = "/setting/auth/filter"
-    Public Const SET_PASS_APPPATH As String = "/setting/path/apppath"
+    Public Const SET_PATH_APPPATH As String = "/setting/path/apppath"
     Public Const SET_SWITCH_USER As String = "/setting/switchuser/user"
     Public Const SET_SWITCH_PASS As String = "/setting/switchuser/password"
     Public Const SET_SWITCH_DOMAIN As String = "/setting/switchuser/domain"

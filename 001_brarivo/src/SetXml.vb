@@ -11,7 +11,7 @@ Public Class SetXml
     '********************************************************************
     '★★★XmlDocument作成★★★
     '********************************************************************
-    Public Function setDocument(ByVal XmlFilePass As String _
+    Public Function setDocument(ByVal XmlFilePath As String _
                                 , ByVal XmlElement As String) As Boolean
         Try
             ' Creates or overwrites the file with a single empty root element, in UTF-8 with tab
@@ -26,7 +26,7 @@ Public Class SetXml
 
             'XmlWriterオブジェクトを作成する
             Dim xw As System.Xml.XmlWriter = System.Xml.XmlWriter.Create( _
-                XmlFilePass, xmlSettings)
+                XmlFilePath, xmlSettings)
 
             '<root>要素を書き込む
             xw.WriteStartElement(XmlElement)
@@ -45,8 +45,8 @@ Public Class SetXml
     '********************************************************************
     '★★★Xml要素追加★★★
     '********************************************************************
-    Public Function setElement(ByVal XmlFilePass As String _
-                                , ByVal XmlElementPass As String _
+    Public Function setElement(ByVal XmlFilePath As String _
+                                , ByVal XmlElementPath As String _
                                 , ByVal XmlElement As String _
                                 , ByVal XmlValue As String) As Boolean
         Dim fs As IO.FileStream = Nothing
@@ -59,11 +59,11 @@ Public Class SetXml
             ' Mode Open requires the file to exist; otherwise the error is logged and False
             ' returned. The stream must be closed before Save, which opens the same path for
             ' writing.
-            fs = New IO.FileStream(XmlFilePass, IO.FileMode.Open, IO.FileAccess.ReadWrite)
+            fs = New IO.FileStream(XmlFilePath, IO.FileMode.Open, IO.FileAccess.ReadWrite)
             Xml.Load(fs)
 
             '要素を追加する対象の要素をすべて検索
-            Dim nodes As XmlNodeList = Xml.SelectNodes(XmlElementPass)
+            Dim nodes As XmlNodeList = Xml.SelectNodes(XmlElementPath)
             ' Every node matched by the XPath gets its own new child. With no match, the file is
             ' saved unchanged.
             For Each node As XmlNode In nodes
@@ -78,7 +78,7 @@ Public Class SetXml
             'ファイルを閉じる
             fs.Close()
             '上書き保存
-            Xml.Save(XmlFilePass)
+            Xml.Save(XmlFilePath)
             Return True
         Catch ex As Exception
             If Not fs Is Nothing Then fs.Close()
@@ -91,19 +91,19 @@ Public Class SetXml
     '********************************************************************
     '★★★値の設定★★★
     '********************************************************************
-    Public Function setValue(ByVal XmlFilePass As String _
-                             , ByVal XmlElementPass As String _
+    Public Function setValue(ByVal XmlFilePath As String _
+                             , ByVal XmlElementPath As String _
                              , ByVal XmlValue As String) As Boolean
         Dim fs As IO.FileStream = Nothing
         Try
 
             Dim Xml As New XmlDocument()
             Xml.XmlResolver = Nothing
-            fs = New IO.FileStream(XmlFilePass, IO.FileMode.Open, IO.FileAccess.ReadWrite)
+            fs = New IO.FileStream(XmlFilePath, IO.FileMode.Open, IO.FileAccess.ReadWrite)
             Xml.Load(fs)
 
             '値を設定する要素をすべて検索
-            Dim nodes As XmlNodeList = Xml.SelectNodes(XmlElementPass)
+            Dim nodes As XmlNodeList = Xml.SelectNodes(XmlElementPath)
             ' InnerText replaces all existing children of each match with the escaped text.
             For Each node As XmlNode In nodes
 
@@ -114,7 +114,7 @@ Public Class SetXml
             'ファイルを閉じる
             fs.Close()
             '上書き保存
-            Xml.Save(XmlFilePass)
+            Xml.Save(XmlFilePath)
             Return True
         Catch ex As Exception
             If Not fs Is Nothing Then fs.Close()
@@ -127,14 +127,14 @@ Public Class SetXml
     '********************************************************************
     '★★★値の読み込み★★★
     '********************************************************************
-    Public Function getValue(ByVal XmlFilePass As String, ByVal XmlElementPass As String) As String
+    Public Function getValue(ByVal XmlFilePath As String, ByVal XmlElementPath As String) As String
         Try
 
             Dim Xml As New XmlDocument()
             Xml.XmlResolver = Nothing
-            Xml.Load(XmlFilePass)
+            Xml.Load(XmlFilePath)
             ' ドキュメント内の対象要素を全て取得する
-            Dim Nodes As XmlNodeList = Xml.SelectNodes(XmlElementPass)
+            Dim Nodes As XmlNodeList = Xml.SelectNodes(XmlElementPath)
 
             Dim tmpVal As String = Nothing
             ' 取得した要素全てを調べる

@@ -46,7 +46,7 @@ Public Class LoginDialog
             Dim xmlFile As String = myFunc.AppPath() + "\admin\Property.xml"
 
             '設定画面データ
-            SettingDialog.TextBox_Software_Pass.Text = MyEncrypt.DecryptString(setXml.getValue(xmlFile, "/setting/path/apppath"), KEY)
+            SettingDialog.TextBox_Software_Path.Text = MyEncrypt.DecryptString(setXml.getValue(xmlFile, "/setting/path/apppath"), KEY)
             SettingDialog.TextBox_Switch_User.Text = MyEncrypt.DecryptString(setXml.getValue(xmlFile, "/setting/switchuser/user"), KEY)
             SettingDialog.MaskedTextBox_Switch_Pass.Text = MyEncrypt.DecryptString(setXml.getValue(xmlFile, "/setting/switchuser/password"), KEY)
             SettingDialog.TextBox_Switch_Domain.Text = MyEncrypt.DecryptString(setXml.getValue(xmlFile, "/setting/switchuser/domain"), KEY)
@@ -64,7 +64,7 @@ Public Class LoginDialog
                 SettingDialog.CheckBox_JAR.Checked = setXml.getValue(xmlFile, "/setting/filter/jar")
             Else
                 '部分コントロール不可
-                SettingDialog.GroupBox_Software_Pass.Enabled = False
+                SettingDialog.GroupBox_Software_Path.Enabled = False
                 SettingDialog.GroupBox_Switch_User.Enabled = False
                 SettingDialog.Label_Perm_Software.Enabled = False
                 SettingDialog.ListBox_Perm_Software.Enabled = False

@@ -35,7 +35,7 @@ Module ModConst
     ''' </summary>
     Public Const SET_AUTH_FILTER As String = "/setting/auth/filter"
     '作成物ディレクトリ
-    Public Const SET_PASS_APPPATH As String = "/setting/path/apppath"
+    Public Const SET_PATH_APPPATH As String = "/setting/path/apppath"
     'ユーザ名
     Public Const SET_SWITCH_USER As String = "/setting/switchuser/user"
     'パスワード

@@ -29,9 +29,9 @@ Partial Class SettingDialog
         Me.TableLayoutPanel_Setting = New System.Windows.Forms.TableLayoutPanel
         Me.OK_Button = New System.Windows.Forms.Button
         Me.Cancel_Button = New System.Windows.Forms.Button
-        Me.GroupBox_Software_Pass = New System.Windows.Forms.GroupBox
-        Me.Button_Software_Pass = New System.Windows.Forms.Button
-        Me.TextBox_Software_Pass = New System.Windows.Forms.TextBox
+        Me.GroupBox_Software_Path = New System.Windows.Forms.GroupBox
+        Me.Button_Software_Path = New System.Windows.Forms.Button
+        Me.TextBox_Software_Path = New System.Windows.Forms.TextBox
         Me.GroupBox_Switch_User = New System.Windows.Forms.GroupBox
         Me.CheckBox_Switch_Domain = New System.Windows.Forms.CheckBox
         Me.Label_Switch_Domain = New System.Windows.Forms.Label
@@ -67,7 +67,7 @@ Partial Class SettingDialog
         Me.TabControl_Setting.SuspendLayout()
         Me.TabPage1.SuspendLayout()
         Me.TableLayoutPanel_Setting.SuspendLayout()
-        Me.GroupBox_Software_Pass.SuspendLayout()
+        Me.GroupBox_Software_Path.SuspendLayout()
         Me.GroupBox_Switch_User.SuspendLayout()
         Me.GroupBox_Extension_Filter.SuspendLayout()
         Me.TabPage2.SuspendLayout()
@@ -89,7 +89,7 @@ Partial Class SettingDialog
         'TabPage1
         '
         Me.TabPage1.Controls.Add(Me.TableLayoutPanel_Setting)
-        Me.TabPage1.Controls.Add(Me.GroupBox_Software_Pass)
+        Me.TabPage1.Controls.Add(Me.GroupBox_Software_Path)
         Me.TabPage1.Controls.Add(Me.GroupBox_Switch_User)
         Me.TabPage1.Controls.Add(Me.GroupBox_Extension_Filter)
         Me.TabPage1.Location = New System.Drawing.Point(4, 22)
@@ -134,32 +134,32 @@ Partial Class SettingDialog
         Me.Cancel_Button.TabIndex = 1
         Me.Cancel_Button.Text = "キャンセル"
         '
-        'GroupBox_Software_Pass
+        'GroupBox_Software_Path
         '
-        Me.GroupBox_Software_Pass.Controls.Add(Me.Button_Software_Pass)
-        Me.GroupBox_Software_Pass.Controls.Add(Me.TextBox_Software_Pass)
-        Me.GroupBox_Software_Pass.Location = New System.Drawing.Point(14, 11)
-        Me.GroupBox_Software_Pass.Name = "GroupBox_Software_Pass"
-        Me.GroupBox_Software_Pass.Size = New System.Drawing.Size(403, 85)
-        Me.GroupBox_Software_Pass.TabIndex = 0
-        Me.GroupBox_Software_Pass.TabStop = False
-        Me.GroupBox_Software_Pass.Text = "モジュール配置フォルダ"
+        Me.GroupBox_Software_Path.Controls.Add(Me.Button_Software_Path)
+        Me.GroupBox_Software_Path.Controls.Add(Me.TextBox_Software_Path)
+        Me.GroupBox_Software_Path.Location = New System.Drawing.Point(14, 11)
+        Me.GroupBox_Software_Path.Name = "GroupBox_Software_Path"
+        Me.GroupBox_Software_Path.Size = New System.Drawing.Size(403, 85)
+        Me.GroupBox_Software_Path.TabIndex = 0
+        Me.GroupBox_Software_Path.TabStop = False
+        Me.GroupBox_Software_Path.Text = "モジュール配置フォルダ"
         '
-        'Button_Software_Pass
+        'Button_Software_Path
         '
-        Me.Button_Software_Pass.Location = New System.Drawing.Point(367, 32)
-        Me.Button_Software_Pass.Name = "Button_Software_Pass"
-        Me.Button_Software_Pass.Size = New System.Drawing.Size(19, 19)
-        Me.Button_Software_Pass.TabIndex = 1
-        Me.Button_Software_Pass.Text = "... "
-        Me.Button_Software_Pass.UseVisualStyleBackColor = True
+        Me.Button_Software_Path.Location = New System.Drawing.Point(367, 32)
+        Me.Button_Software_Path.Name = "Button_Software_Path"
+        Me.Button_Software_Path.Size = New System.Drawing.Size(19, 19)
+        Me.Button_Software_Path.TabIndex = 1
+        Me.Button_Software_Path.Text = "... "
+        Me.Button_Software_Path.UseVisualStyleBackColor = True
         '
-        'TextBox_Software_Pass
+        'TextBox_Software_Path
         '
-        Me.TextBox_Software_Pass.Location = New System.Drawing.Point(13, 33)
-        Me.TextBox_Software_Pass.Name = "TextBox_Software_Pass"
-        Me.TextBox_Software_Pass.Size = New System.Drawing.Size(343, 19)
-        Me.TextBox_Software_Pass.TabIndex = 0
+        Me.TextBox_Software_Path.Location = New System.Drawing.Point(13, 33)
+        Me.TextBox_Software_Path.Name = "TextBox_Software_Path"
+        Me.TextBox_Software_Path.Size = New System.Drawing.Size(343, 19)
+        Me.TextBox_Software_Path.TabIndex = 0
         '
         'GroupBox_Switch_User
         '
@@ -499,8 +499,8 @@ Partial Class SettingDialog
         Me.TabControl_Setting.ResumeLayout(False)
         Me.TabPage1.ResumeLayout(False)
         Me.TableLayoutPanel_Setting.ResumeLayout(False)
-        Me.GroupBox_Software_Pass.ResumeLayout(False)
-        Me.GroupBox_Software_Pass.PerformLayout()
+        Me.GroupBox_Software_Path.ResumeLayout(False)
+        Me.GroupBox_Software_Path.PerformLayout()
         Me.GroupBox_Switch_User.ResumeLayout(False)
         Me.GroupBox_Switch_User.PerformLayout()
         Me.GroupBox_Extension_Filter.ResumeLayout(False)
@@ -514,7 +514,7 @@ Partial Class SettingDialog
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents GroupBox_Software_Pass As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox_Software_Path As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox_Extension_Filter As System.Windows.Forms.GroupBox
     Friend WithEvents CheckBox_INF As System.Windows.Forms.CheckBox
     Friend WithEvents CheckBox_JAR As System.Windows.Forms.CheckBox
@@ -524,8 +524,8 @@ Partial Class SettingDialog
     Friend WithEvents CheckBox_BAT As System.Windows.Forms.CheckBox
     Friend WithEvents CheckBox_MSI As System.Windows.Forms.CheckBox
     Friend WithEvents CheckBox_EXE As System.Windows.Forms.CheckBox
-    Friend WithEvents Button_Software_Pass As System.Windows.Forms.Button
-    Friend WithEvents TextBox_Software_Pass As System.Windows.Forms.TextBox
+    Friend WithEvents Button_Software_Path As System.Windows.Forms.Button
+    Friend WithEvents TextBox_Software_Path As System.Windows.Forms.TextBox
     Friend WithEvents GroupBox_Switch_User As System.Windows.Forms.GroupBox
     Friend WithEvents Label_Switch_Pass As System.Windows.Forms.Label
     Friend WithEvents Label_Switch_User As System.Windows.Forms.Label

@@ -17,7 +17,7 @@ Public Class SettingDialog
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub Button_Software_Pass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Software_Pass.Click
+    Private Sub Button_Software_Path_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Software_Path.Click
         Try
             Dim func As New MyFunc
             Dim objDialog As New FolderBrowserDialog
@@ -38,12 +38,12 @@ Public Class SettingDialog
             End If
 
             If objDialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                TextBox_Software_Pass.Text = objDialog.SelectedPath
+                TextBox_Software_Path.Text = objDialog.SelectedPath
             End If
         Catch ex As Exception
             Dim func As New MyFunc
             ' Errors are only logged, and the user sees no message.
-            func.CreateLog("Exception" & vbTab & Me.GetType.ToString & ".Button_Software_Pass_Click" & vbTab & ex.Message)
+            func.CreateLog("Exception" & vbTab & Me.GetType.ToString & ".Button_Software_Path_Click" & vbTab & ex.Message)
         End Try
     End Sub
 
@@ -93,7 +93,7 @@ Public Class SettingDialog
             Dim strEnApp As String = "<モジュール配置フォルダーのパスを入力>"
             ' Only an existing folder is saved. Otherwise the placeholder text is stored,
             ' encrypted like a real path.
-            If IO.Directory.Exists(TextBox_Software_Pass.Text) Then strEnApp = TextBox_Software_Pass.Text
+            If IO.Directory.Exists(TextBox_Software_Path.Text) Then strEnApp = TextBox_Software_Path.Text
             If objSetXml.setValue(XMLPath, "/setting/path/apppath", MyEncrypt.EncryptString(strEnApp, KEY)) = False Then Result = "設定の更新に失敗しました"
 
             If objSetXml.setValue(XMLPath, "/setting/switchuser/user", MyEncrypt.EncryptString(TextBox_Switch_User.Text, KEY)) = False Then Result = "設定の更新に失敗しました"
