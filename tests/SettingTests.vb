@@ -79,7 +79,7 @@ Public Class SettingTests
 
         Click(setting, "Button_Select_Software", file:=tool)
         Assert.Equal({setup, tool}, list.Items.Cast(Of String)())
-        Assert.Equal(tool, Find(Of TextBox)(setting, "TextBox_Add_Sofrware").Text)
+        Assert.Equal(tool, Find(Of TextBox)(setting, "TextBox_Add_Software").Text)
 
         list.SelectedItem = setup
         Assert.NotNull(Find(Of PictureBox)(setting, "PictureBox_Icon_Image").Image)

@@ -616,7 +616,7 @@ Public Class MyFunc
     '********************************************************************
     Public Sub GetRegValue(ByVal BaseKey As String _
                            , ByVal SubKey As String _
-                           , ByRef RetValuse As String)
+                           , ByRef RetValue As String)
         Dim baseRegistryKey As Microsoft.Win32.RegistryKey = Nothing
         Try
 
@@ -637,19 +637,19 @@ Public Class MyFunc
                 For Each valueName In valueNames
                     tmpSubKey = baseRegistryKey.GetValue(SubKey)
                     If tmpSubKey <> Nothing Then
-                        RetValuse = tmpSubKey
+                        RetValue = tmpSubKey
                         Exit Sub
 
                     End If
                 Next
 
-                GetRegValue(BaseKey & "\" & subKeyName, SubKey, RetValuse)
+                GetRegValue(BaseKey & "\" & subKeyName, SubKey, RetValue)
             Next
             For Each valueName In valueNames
                 tmpSubKey = baseRegistryKey.GetValue(SubKey)
                 If tmpSubKey <> Nothing Then
                     ' When nothing is found, the caller's value stays as it was.
-                    RetValuse = tmpSubKey
+                    RetValue = tmpSubKey
                     Exit Sub
                 End If
             Next

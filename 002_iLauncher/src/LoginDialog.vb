@@ -69,7 +69,7 @@ Public Class LoginDialog
                 SettingDialog.Label_Perm_Software.Enabled = False
                 SettingDialog.ListBox_Perm_Software.Enabled = False
                 SettingDialog.Label_Add_Software.Enabled = False
-                SettingDialog.TextBox_Add_Sofrware.Enabled = False
+                SettingDialog.TextBox_Add_Software.Enabled = False
                 SettingDialog.Button_Select_Software.Enabled = False
                 SettingDialog.Label_ICON_IMAGE.Enabled = False
                 SettingDialog.PictureBox_Icon_Image.Enabled = False

@@ -26,7 +26,7 @@ Partial Class RegistDialog
         Me.GroupBox_Regist = New System.Windows.Forms.GroupBox()
         Me.TextBox_Regist = New System.Windows.Forms.TextBox()
         Me.Button_Exec_Regist = New System.Windows.Forms.Button()
-        Me.Button_Regist_Cansel = New System.Windows.Forms.Button()
+        Me.Button_Regist_Cancel = New System.Windows.Forms.Button()
         Me.GroupBox_Regist.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -61,21 +61,21 @@ Partial Class RegistDialog
         Me.Button_Exec_Regist.Text = "レジスト"
         Me.Button_Exec_Regist.UseVisualStyleBackColor = True
         '
-        'Button_Regist_Cansel
+        'Button_Regist_Cancel
         '
-        Me.Button_Regist_Cansel.Location = New System.Drawing.Point(356, 211)
-        Me.Button_Regist_Cansel.Name = "Button_Regist_Cansel"
-        Me.Button_Regist_Cansel.Size = New System.Drawing.Size(67, 27)
-        Me.Button_Regist_Cansel.TabIndex = 4
-        Me.Button_Regist_Cansel.Text = "キャンセル"
-        Me.Button_Regist_Cansel.UseVisualStyleBackColor = True
+        Me.Button_Regist_Cancel.Location = New System.Drawing.Point(356, 211)
+        Me.Button_Regist_Cancel.Name = "Button_Regist_Cancel"
+        Me.Button_Regist_Cancel.Size = New System.Drawing.Size(67, 27)
+        Me.Button_Regist_Cancel.TabIndex = 4
+        Me.Button_Regist_Cancel.Text = "キャンセル"
+        Me.Button_Regist_Cancel.UseVisualStyleBackColor = True
         '
         'RegistDialog
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(435, 256)
-        Me.Controls.Add(Me.Button_Regist_Cansel)
+        Me.Controls.Add(Me.Button_Regist_Cancel)
         Me.Controls.Add(Me.Button_Exec_Regist)
         Me.Controls.Add(Me.GroupBox_Regist)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
@@ -94,5 +94,5 @@ Partial Class RegistDialog
     Friend WithEvents GroupBox_Regist As System.Windows.Forms.GroupBox
     Friend WithEvents Button_Exec_Regist As System.Windows.Forms.Button
     Friend WithEvents TextBox_Regist As System.Windows.Forms.TextBox
-    Friend WithEvents Button_Regist_Cansel As System.Windows.Forms.Button
+    Friend WithEvents Button_Regist_Cancel As System.Windows.Forms.Button
 End Class

@@ -37,7 +37,7 @@ Public Class RegistDialog
         End Try
     End Sub
 
-    Private Sub Button_Regist_Cansel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Regist_Cansel.Click
+    Private Sub Button_Regist_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Regist_Cancel.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub

@@ -53,12 +53,12 @@ Partial Class SettingDialog
         Me.PictureBox_Icon_Image = New System.Windows.Forms.PictureBox
         Me.Label_ICON_IMAGE = New System.Windows.Forms.Label
         Me.Button_Select_Software = New System.Windows.Forms.Button
-        Me.TextBox_Add_Sofrware = New System.Windows.Forms.TextBox
+        Me.TextBox_Add_Software = New System.Windows.Forms.TextBox
         Me.Label_Add_Software = New System.Windows.Forms.Label
         Me.Label_Perm_Software = New System.Windows.Forms.Label
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel
         Me.Button_Exec_Shortcut = New System.Windows.Forms.Button
-        Me.Button_Cacsel_Shortcut = New System.Windows.Forms.Button
+        Me.Button_Cancel_Shortcut = New System.Windows.Forms.Button
         Me.ListBox_Perm_Software = New System.Windows.Forms.ListBox
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.削除ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -341,7 +341,7 @@ Partial Class SettingDialog
         Me.TabPage2.Controls.Add(Me.PictureBox_Icon_Image)
         Me.TabPage2.Controls.Add(Me.Label_ICON_IMAGE)
         Me.TabPage2.Controls.Add(Me.Button_Select_Software)
-        Me.TabPage2.Controls.Add(Me.TextBox_Add_Sofrware)
+        Me.TabPage2.Controls.Add(Me.TextBox_Add_Software)
         Me.TabPage2.Controls.Add(Me.Label_Add_Software)
         Me.TabPage2.Controls.Add(Me.Label_Perm_Software)
         Me.TabPage2.Controls.Add(Me.TableLayoutPanel1)
@@ -381,13 +381,13 @@ Partial Class SettingDialog
         Me.Button_Select_Software.Text = "... "
         Me.Button_Select_Software.UseVisualStyleBackColor = True
         '
-        'TextBox_Add_Sofrware
+        'TextBox_Add_Software
         '
-        Me.TextBox_Add_Sofrware.Location = New System.Drawing.Point(14, 243)
-        Me.TextBox_Add_Sofrware.Name = "TextBox_Add_Sofrware"
-        Me.TextBox_Add_Sofrware.ReadOnly = True
-        Me.TextBox_Add_Sofrware.Size = New System.Drawing.Size(377, 19)
-        Me.TextBox_Add_Sofrware.TabIndex = 7
+        Me.TextBox_Add_Software.Location = New System.Drawing.Point(14, 243)
+        Me.TextBox_Add_Software.Name = "TextBox_Add_Software"
+        Me.TextBox_Add_Software.ReadOnly = True
+        Me.TextBox_Add_Software.Size = New System.Drawing.Size(377, 19)
+        Me.TextBox_Add_Software.TabIndex = 7
         '
         'Label_Add_Software
         '
@@ -414,7 +414,7 @@ Partial Class SettingDialog
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel1.Controls.Add(Me.Button_Exec_Shortcut, 0, 0)
-        Me.TableLayoutPanel1.Controls.Add(Me.Button_Cacsel_Shortcut, 1, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.Button_Cancel_Shortcut, 1, 0)
         Me.TableLayoutPanel1.Location = New System.Drawing.Point(274, 323)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
@@ -431,15 +431,15 @@ Partial Class SettingDialog
         Me.Button_Exec_Shortcut.TabIndex = 0
         Me.Button_Exec_Shortcut.Text = "作成"
         '
-        'Button_Cacsel_Shortcut
+        'Button_Cancel_Shortcut
         '
-        Me.Button_Cacsel_Shortcut.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.Button_Cacsel_Shortcut.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.Button_Cacsel_Shortcut.Location = New System.Drawing.Point(76, 3)
-        Me.Button_Cacsel_Shortcut.Name = "Button_Cacsel_Shortcut"
-        Me.Button_Cacsel_Shortcut.Size = New System.Drawing.Size(67, 27)
-        Me.Button_Cacsel_Shortcut.TabIndex = 1
-        Me.Button_Cacsel_Shortcut.Text = "キャンセル"
+        Me.Button_Cancel_Shortcut.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Button_Cancel_Shortcut.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Button_Cancel_Shortcut.Location = New System.Drawing.Point(76, 3)
+        Me.Button_Cancel_Shortcut.Name = "Button_Cancel_Shortcut"
+        Me.Button_Cancel_Shortcut.Size = New System.Drawing.Size(67, 27)
+        Me.Button_Cancel_Shortcut.TabIndex = 1
+        Me.Button_Cancel_Shortcut.Text = "キャンセル"
         '
         'ListBox_Perm_Software
         '
@@ -544,12 +544,12 @@ Partial Class SettingDialog
     Friend WithEvents ListBox_Perm_Software As System.Windows.Forms.ListBox
     Friend WithEvents PictureBox_Icon_Image As System.Windows.Forms.PictureBox
     Friend WithEvents Button_Select_Software As System.Windows.Forms.Button
-    Friend WithEvents TextBox_Add_Sofrware As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_Add_Software As System.Windows.Forms.TextBox
     Friend WithEvents Label_Add_Software As System.Windows.Forms.Label
     Friend WithEvents Label_Perm_Software As System.Windows.Forms.Label
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Button_Exec_Shortcut As System.Windows.Forms.Button
-    Friend WithEvents Button_Cacsel_Shortcut As System.Windows.Forms.Button
+    Friend WithEvents Button_Cancel_Shortcut As System.Windows.Forms.Button
     Friend WithEvents Label_ICON_IMAGE As System.Windows.Forms.Label
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents 削除ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

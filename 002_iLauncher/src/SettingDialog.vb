@@ -344,14 +344,14 @@ Public Class SettingDialog
                 Exit Sub
             End If
             ' The text box is set before the empty check, so cancelling the file dialog clears it.
-            TextBox_Add_Sofrware.Text = FilePath
+            TextBox_Add_Software.Text = FilePath
             If FilePath = Nothing Then Exit Sub
             ' Only the encrypted form is stored. The plain path stays in the text box for the icon
             ' lookup below.
             FilePath = MyEncrypt.EncryptString(FilePath, KEY)
             SetExecuteFile(FilePath)
             GetExecuteFile()
-            GetIconImage(TextBox_Add_Sofrware.Text)
+            GetIconImage(TextBox_Add_Software.Text)
         Catch ex As Exception
             Dim func As New MyFunc
             func.CreateLog("Exception" & vbTab & Me.GetType.ToString & ".Button_Select_Software_Click" & vbTab & ex.Message)
@@ -399,7 +399,7 @@ Public Class SettingDialog
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub Button_Cacsel_Shortcut_Click(sender As Object, e As EventArgs) Handles Button_Cacsel_Shortcut.Click
+    Private Sub Button_Cancel_Shortcut_Click(sender As Object, e As EventArgs) Handles Button_Cancel_Shortcut.Click
         DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
