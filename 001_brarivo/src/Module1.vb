@@ -1,15 +1,15 @@
 Module Module1
     Sub Main(ByVal CmdArgs() As String)
         Try
-            Dim url As String       '実行ファイル
+            Dim exePath As String   '実行ファイル
             Dim SaveLine As String  '許可ファイル
-            Dim Exe As String       '拡張子
+            Dim extension As String '拡張子
             Dim cmd As String       '実行コマンド
             Dim user As String      '実行ユーザ
             Dim pas As String       '実行パスワード
             Dim domain As String    '実行ドメイン
 
-            url = MyEncrypt.DecryptString(CmdArgs(0), KEY)
+            exePath = MyEncrypt.DecryptString(CmdArgs(0), KEY)
 
             Dim fnc As New MyFunc
             Dim FilePath As String
@@ -24,7 +24,7 @@ Module Module1
 
             Do While sysRead.Peek() >= 0 'ファイルの終端までループ
                 SaveLine = MyEncrypt.DecryptString(Replace(sysRead.ReadLine(), """", "", , , CompareMethod.Binary), KEY)
-                If SaveLine = url Then
+                If SaveLine = exePath Then
                     Exit Do
                 Else
                     If sysRead.Peek = -1 Then
@@ -52,21 +52,21 @@ Module Module1
             End If
 
             cmd = Nothing
-            Exe = fnc.GetFileExtension(url).ToUpper
+            extension = fnc.GetFileExtension(exePath).ToUpper
 
-            If Exe = ".EXE" Then
-                cmd = """" & url & """"
-            ElseIf Exe = ".MSI" Then
-                cmd = "msiexec.exe /i """ & url & """"
-            ElseIf Exe = ".CMD" Then
-                cmd = "cmd.exe /c """ & url & """"
-            ElseIf Exe = ".BAT" Then
-                cmd = "cmd.exe /c """ & url & """"
-            ElseIf Exe = ".VBS" Then
-                cmd = "wscript.exe """ & url & """"
-            ElseIf Exe = ".JS" Then
-            ElseIf Exe = ".INF" Then
-            ElseIf Exe = ".JAR" Then
+            If extension = ".EXE" Then
+                cmd = """" & exePath & """"
+            ElseIf extension = ".MSI" Then
+                cmd = "msiexec.exe /i """ & exePath & """"
+            ElseIf extension = ".CMD" Then
+                cmd = "cmd.exe /c """ & exePath & """"
+            ElseIf extension = ".BAT" Then
+                cmd = "cmd.exe /c """ & exePath & """"
+            ElseIf extension = ".VBS" Then
+                cmd = "wscript.exe """ & exePath & """"
+            ElseIf extension = ".JS" Then
+            ElseIf extension = ".INF" Then
+            ElseIf extension = ".JAR" Then
             End If
 
             Dim sw As New SwitchUser

@@ -68,11 +68,11 @@ Public Class SetXml
             ' saved unchanged.
             For Each node As XmlNode In nodes
                 '新しい要素を作成
-                Dim err As System.Xml.XmlElement = Xml.CreateElement(XmlElement)
+                Dim newElement As System.Xml.XmlElement = Xml.CreateElement(XmlElement)
                 '要素を追加
-                node.AppendChild(err)
+                node.AppendChild(newElement)
                 '追加した要素に値を設定
-                err.InnerText = XmlValue
+                newElement.InnerText = XmlValue
             Next
 
             'ファイルを閉じる
