@@ -591,7 +591,7 @@ Public Class MyFunc
             iph = System.Net.Dns.GetHostEntry(Adr)
             ' Returns Nothing when the lookup gives back only the address text, or when the lookup
             ' fails.
-            If iph.HostName.ToString = Adr Then
+            If iph.HostName = Adr Then
                 Return Nothing
             Else
                 Return iph.HostName

@@ -89,7 +89,6 @@ Public Class Main
 
             '自作関数クラスのインスタンス生成
             Dim MyFunc As New MyFunc
-            Dim MyFuncForm As New MyFuncForm
             Dim SetXml As New SetXml
 
             'パラメータファイル

@@ -34,7 +34,7 @@ Public Class SettingDialog
                 ' The browser opens at the saved folder only if that folder still exists.
                 objDialog.SelectedPath = ModulePath
             Else
-                objDialog.SelectedPath = CStr(0)
+                objDialog.SelectedPath = "0"
             End If
 
             If objDialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
@@ -562,7 +562,6 @@ Public Class SettingDialog
             '説明を指定
             wsl.Description = "InstallLauncher for User"
             '使用するアイコンを指定（(アイコンファイルパス, 番号)と指定する）
-            Dim makestr As String = Nothing
             Select Case func.GetFileExtension(Me.ListBox_Perm_Software.SelectedItem.ToString).ToUpper
                 Case ".EXE"
                     ' IconLocation takes "file,index". An exe uses its own first icon, and the
